@@ -32,8 +32,6 @@ Friend Class CompararItensListview
             '' comparar datas
             If (Date.TryParse(itemY.SubItems(Me.Coluna).Text, Data1)) Then
                 Result1 = Date.Compare(CDate(itemX.SubItems(Me.Coluna).Text), CDate(itemY.SubItems(Me.Coluna).Text))
-                MsgBox(itemX.SubItems(Me.Coluna).Text)
-                MsgBox(itemY.SubItems(Me.Coluna).Text)
             Else
                 ' When only x parses, x sorts before y; the number branch below does the same.
                 Result1 = -1
