@@ -26,7 +26,7 @@ Public Class Form1
                                                                     Me.ListView1.Sorting)
     End Sub
 
-    Private Sub FrmCompararItens_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' 539 / 2 = 269.5, which Convert.ToInt32 rounds to 270.
         Me.ListView1.Columns.Add("COLUNA1", Convert.ToInt32(Me.ListView1.Width / 2))
         Me.ListView1.Columns.Add("COLUNA2", Convert.ToInt32(Me.ListView1.Width / 2))
