@@ -1,5 +1,5 @@
 ''' <summary>
-''' The program's jobs through Form1 as it starts: the list it shows, and the sort a header click
+''' What Form1 does as it starts: the list it shows, and the sort a header click
 ''' gives.
 ''' </summary>
 Public Class Form1Tests
